@@ -27,14 +27,15 @@ Public Class AppVPackBrowse
             Dim startTime As DateTime, EndTime As DateTime
             Dim ts As TimeSpan
 
-            ' Exceptions from LoadFiles are swallowed so the form still opens. The timing below is
-            ' computed either way.
+            ' Exceptions from LoadFiles are shown in a message so the form still opens. The timing
+            ' below is computed either way.
             Try
                 startTime = DateTime.Now
                 LoadFiles()
                 EndTime = DateTime.Now
             Catch ex As Exception
-
+                EndTime = DateTime.Now
+                MsgBox("Could not read the App-V package: " & ex.Message, MsgBoxStyle.Exclamation)
             End Try
             Logit("Completed File enumeration")
             ts = EndTime - startTime
@@ -55,7 +56,7 @@ Public Class AppVPackBrowse
 
     End Sub
     Function LoadFiles()
-        Dim filecount, filesize As Integer
+        Dim filecount As Integer, filesize As Long
 
         ' The shortest input accepted here is 9 characters. ExtractFiles uses a 7-character
         ' minimum instead.
@@ -99,8 +100,7 @@ Public Class AppVPackBrowse
         Next
 
         Label_totfiles.Text = filecount.ToString
-        ' The shown size is getsrcfilesize plus 98. As an Integer, the sum must stay below
-        ' 2,147,483,647.
+        ' The shown size is getsrcfilesize plus 98.
         filesize = oListo.getsrcfilesize(sourcefile) + 98
         Label_packsize.Text = filesize.ToString
 
@@ -196,7 +196,8 @@ Handles ListView_PackageFiles.ColumnClick
                 LoadFiles()
                 EndTime = DateTime.Now
             Catch ex As Exception
-
+                EndTime = DateTime.Now
+                MsgBox("Could not read the App-V package: " & ex.Message, MsgBoxStyle.Exclamation)
             End Try
 
             ts = EndTime - startTime
@@ -221,7 +222,8 @@ Handles ListView_PackageFiles.ColumnClick
             LoadFiles()
             EndTime = DateTime.Now
         Catch ex As Exception
-
+            EndTime = DateTime.Now
+            MsgBox("Could not read the App-V package: " & ex.Message, MsgBoxStyle.Exclamation)
         End Try
         Logit("Completed File enumeration")
         ts = EndTime - startTime

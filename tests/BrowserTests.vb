@@ -109,18 +109,23 @@ Public Class BrowserTests
 
     <Fact>
     Sub ChecksShowTheirMessageAndListOrExtractNothing()
+        Dim broken As String = Path.Combine(DataFolder, "broken.appv")
         Dim messages = Drive(Sub(form)
                                  Load(form, "a.appv")
                                  Load(form, Path.Combine(DataFolder, "sample.zip"))
                                  form.TextBox_SourceFile.Text = "a.appv"
                                  form.Button3.PerformClick()
-                                 ' Not a package: the form swallows the failure and lists nothing.
-                                 Load(form, Path.Combine(DataFolder, "broken.appv"))
+                                 ' Not a package, typed or chosen: the form shows the failure, lists nothing and times the try.
+                                 Load(form, broken)
                                  Assert.Empty(form.ListView_PackageFiles.Items)
+                                 Assert.Matches("^\d+\.\d{6}$", form.Label_enumtime.Text)
+                                 form.Button1.PerformClick()
+                                 Assert.Matches("^\d+\.\d{6}$", form.Label_enumtime.Text)
                                  Load(form, Package)
                                  form.Button3.PerformClick()
-                             End Sub)
+                             End Sub, file:=broken)
+        Dim failure As String = "Could not read the App-V package: No Zip64 end record: " & broken
         Assert.Equal({"Please enter the path or URL to an App-V package.", "You can only browse for '.appv' files.",
-                      "Please enter the path or URL to an App-V package.", "Please select a file to extract."}, messages)
+                      "Please enter the path or URL to an App-V package.", failure, failure, "Please select a file to extract."}, messages)
     End Sub
 End Class
