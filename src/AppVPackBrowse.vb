@@ -15,7 +15,7 @@ Public Class AppVPackBrowse
     ''' </summary>
     Dim strlogfile = strfolder & "\AppV5B.log"
     Dim sourcefile As String = ""
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub AppVPackBrowse_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Auto-load runs only with exactly one argument. With none or several, the form opens
         ' empty.
@@ -72,24 +72,24 @@ Public Class AppVPackBrowse
         End If
         sourcefile = TextBox_SourceFile.Text.ToString
         ListView_PackageFiles.Items.Clear()
-        Dim fna As String
+        Dim filename As String
         Dim icn4ext As Integer
         Dim rowdata As List(Of String)
         ' browse package
-        Dim oListo As New XDIconXT.XDIconXT
+        Dim packagereader As New XDIconXT.XDIconXT
 
         ' Each row must hold at least six strings, indexed 0–5 in column order.
-        filelist = oListo.getfilelist(sourcefile)
+        filelist = packagereader.getfilelist(sourcefile)
 
         filecount = 0
         icn4ext = 0
-        fna = ""
+        filename = ""
         For Each rowdata In filelist
             ' Names are lowercased for display, and extraction later passes this lowercased name
             ' back to XDIconXT.
-            fna = LCase(rowdata(0).ToString)
-            icn4ext = selicon(fna)
-            Dim itm As ListViewItem = New ListViewItem(fna, icn4ext)
+            filename = LCase(rowdata(0).ToString)
+            icn4ext = selicon(filename)
+            Dim itm As ListViewItem = New ListViewItem(filename, icn4ext)
             itm.SubItems.Add(rowdata(1).ToString)
             itm.SubItems.Add(rowdata(2).ToString)
             itm.SubItems.Add(rowdata(3).ToString)
@@ -101,7 +101,7 @@ Public Class AppVPackBrowse
 
         Label_totfiles.Text = filecount.ToString
         ' The shown size is getsrcfilesize plus 98.
-        filesize = oListo.getsrcfilesize(sourcefile) + 98
+        filesize = packagereader.getsrcfilesize(sourcefile) + 98
         Label_packsize.Text = filesize.ToString
 
         Dim packsizekb As Double
@@ -276,27 +276,27 @@ Handles ListView_PackageFiles.ColumnClick
             For Each item As ListViewItem In ListView_PackageFiles.Items
                 If item.Selected = True Then
                     totfilecount = totfilecount + 1
-                    Dim holder As Long
-                    Dim oster As New XDIconXT.XDIconXT
-                    Dim holder2 As Long
-                    Dim filenam As String = item.SubItems(0).Text
+                    Dim compressedsize As Long
+                    Dim packagereader As New XDIconXT.XDIconXT
+                    Dim offset As Long
+                    Dim filename As String = item.SubItems(0).Text
                     ' Column 3 (compressed size) and column 5 (offset) must hold numeric text,
                     ' because they are converted to Long outside any Try.
-                    holder = item.SubItems(3).Text
-                    holder2 = item.SubItems(5).Text
+                    compressedsize = item.SubItems(3).Text
+                    offset = item.SubItems(5).Text
                     ' Reset per file so that an exception thrown below counts as a failure.
                     extractortn = "False"
                     ' Both paths take the same arguments. The throttled one requests the file in
                     ' 1460-byte chunks, per the checkbox tooltip.
                     If CheckBox_Throttle.Checked = True Then
                         Try
-                            extractortn = oster.GetFile1460(sourcefile, filenam, holder2, holder, extractdir)
+                            extractortn = packagereader.GetFile1460(sourcefile, filename, offset, compressedsize, extractdir)
                         Catch ex As Exception
                             ' ignore it
                         End Try
                     Else
                         Try
-                            extractortn = oster.xtractfileoffset(sourcefile, filenam, holder2, holder, extractdir)
+                            extractortn = packagereader.xtractfileoffset(sourcefile, filename, offset, compressedsize, extractdir)
                         Catch ex As Exception
                             ' ignore
                         End Try
