@@ -20,7 +20,7 @@ Public Class AppVPackBrowse
         ' Auto-load runs only with exactly one argument. With none or several, the form opens
         ' empty.
         If My.Application.CommandLineArgs.Count = 1 Then
-            sourcefile = My.Application.CommandLineArgs.Item(0).ToString
+            sourcefile = My.Application.CommandLineArgs.Item(0)
             TextBox_SourceFile.Text = sourcefile
 
             ' now enumerate
@@ -60,17 +60,17 @@ Public Class AppVPackBrowse
 
         ' The shortest input accepted here is 9 characters. ExtractFiles uses a 7-character
         ' minimum instead.
-        If TextBox_SourceFile.Text.ToString.Length < 9 Then
+        If TextBox_SourceFile.Text.Length < 9 Then
             MsgBox("Please enter the path or URL to an App-V package.", MsgBoxStyle.Information)
             Return (Nothing)
         End If
         ' This is a case-insensitive suffix test with no dot, so any text ending in "appv" passes,
         ' path or URL alike.
-        If LCase(TextBox_SourceFile.Text.ToString).EndsWith("appv") = False Then
+        If LCase(TextBox_SourceFile.Text).EndsWith("appv") = False Then
             MsgBox("You can only browse for '.appv' files.", MsgBoxStyle.Information)
             Return (Nothing)
         End If
-        sourcefile = TextBox_SourceFile.Text.ToString
+        sourcefile = TextBox_SourceFile.Text
         ListView_PackageFiles.Items.Clear()
         Dim filename As String
         Dim icn4ext As Integer
@@ -87,14 +87,14 @@ Public Class AppVPackBrowse
         For Each rowdata In filelist
             ' Names are lowercased for display, and extraction later passes this lowercased name
             ' back to XDIconXT.
-            filename = LCase(rowdata(0).ToString)
+            filename = LCase(rowdata(0))
             icn4ext = selicon(filename)
             Dim itm As ListViewItem = New ListViewItem(filename, icn4ext)
-            itm.SubItems.Add(rowdata(1).ToString)
-            itm.SubItems.Add(rowdata(2).ToString)
-            itm.SubItems.Add(rowdata(3).ToString)
-            itm.SubItems.Add(rowdata(4).ToString)
-            itm.SubItems.Add(rowdata(5).ToString)
+            itm.SubItems.Add(rowdata(1))
+            itm.SubItems.Add(rowdata(2))
+            itm.SubItems.Add(rowdata(3))
+            itm.SubItems.Add(rowdata(4))
+            itm.SubItems.Add(rowdata(5))
             ListView_PackageFiles.Items.Add(itm)
             filecount = filecount + 1
         Next
@@ -185,8 +185,8 @@ Handles ListView_PackageFiles.ColumnClick
         If resultpicker = Windows.Forms.DialogResult.Cancel Then
             Exit Sub
         Else
-            filepath = filepicker.FileName.ToString
-            If filepath.ToString.Length > 0 Then
+            filepath = filepicker.FileName
+            If filepath.Length > 0 Then
                 TextBox_SourceFile.Text = filepath
             End If
             Me.Cursor = Cursors.WaitCursor
@@ -245,7 +245,7 @@ Handles ListView_PackageFiles.ColumnClick
         Dim startTime As DateTime, EndTime As DateTime
         Dim ts As TimeSpan
 
-        Dim sourcefile As String = TextBox_SourceFile.Text.ToString
+        Dim sourcefile As String = TextBox_SourceFile.Text
         If sourcefile.Length < 7 Then
             MsgBox("Please enter the path or URL to an App-V package.", MsgBoxStyle.Information)
             ' The cursor is reset here because callers set WaitCursor before calling in.
@@ -265,7 +265,7 @@ Handles ListView_PackageFiles.ColumnClick
             Me.Cursor = Cursors.Default
             Exit Function
         Else
-            extractdir = folderpicker.SelectedPath.ToString
+            extractdir = folderpicker.SelectedPath
             ' extract
             Dim extractortn As String = "False"
 
@@ -335,11 +335,10 @@ Handles ListView_PackageFiles.ColumnClick
         ExtractFiles()
     End Sub
     ''' <summary>
-    ''' Returns an ImageList1 index as a string, which is converted to Integer by the caller. Text
-    ''' after the last dot is the extension. A name with no dot is compared whole. Unknown
-    ''' extensions get 15. Indices 12–14 are the button images.
+    ''' Returns an ImageList1 index. Text after the last dot is the extension. A name with no dot is
+    ''' compared whole. Unknown extensions get 15. Indices 12–14 are the button images.
     ''' </summary>
-    Function selicon(fname As String) As String
+    Function selicon(fname As String) As Integer
         Dim ext As String = LCase(Mid(fname, InStrRev(fname, ".") + 1))
         '---looking for file type to select icon
         Select Case ext
